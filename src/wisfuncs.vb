@@ -44,7 +44,6 @@ Namespace Global.functions
         ''' </summary>
         Public Function FloatToHexStr(ByVal text As String) As String
             Dim bytes As Byte() = BitConverter.GetBytes(Convert.ToSingle(text))
-            If Not BitConverter.IsLittleEndian Then Array.Reverse(bytes)
             Return BitConverter.ToString(bytes).Replace("-", "")
         End Function
 
