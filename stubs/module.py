@@ -72,12 +72,12 @@ class Module:
             return None
         command = request[3:]
         try:
-            if command.startswith("RREG"):
+            if command[:4] in ("RREG", "WREG"):
                 addr, count = int(command[4:8], 16), int(command[8:12], 16)
+            if command.startswith("RREG"):
                 self.compute_outputs()
                 return bytes(self.mem[addr:addr + count]).hex().upper()
             if command.startswith("WREG"):
-                addr, count = int(command[4:8], 16), int(command[8:12], 16)
                 data = bytes.fromhex(command[12:12 + 2 * count])
                 if len(data) != count:
                     return None
