@@ -44,6 +44,7 @@ Public Class frmAIOMonitor
 
         ' This call is required by the designer.
         InitializeComponent()
+        AddHandler m_TimerDly.Tick, AddressOf onTimerDlyTick
     End Sub
 
     ''' <summary>
@@ -150,8 +151,8 @@ Public Class frmAIOMonitor
 
     ''' <summary>
     ''' Returns False if any step throws, including a Nothing reply failing on .Length inside a
-    ''' channel reader. The input boxes may already be updated when the output read fails, and the
-    ''' callers here do not check the result.
+    ''' channel reader, and then shows an error in the status bar. The input boxes may already be
+    ''' updated when the output read fails, and the callers here do not check the result.
     ''' </summary>
     Private Function readAIOInfo() As Boolean
         Try
@@ -179,6 +180,7 @@ Public Class frmAIOMonitor
             Call getOutputCH4(ret)
             Return True
         Catch
+            frmMain.ShowTssl("Can't read data from module")
             Return False
         End Try
 
@@ -208,14 +210,21 @@ Public Class frmAIOMonitor
                 m_TimerRead = New Timer
                 AddHandler m_TimerRead.Tick, AddressOf onTimerReadTick
                 ' MaxLength 3 keeps the typed value at most 999, within Int16. A value of 3 gives
-                ' an Interval of 3000 ms.
-                Dim ms As Integer = Convert.ToInt16(txtAutoReadTime.Text)
+                ' an Interval of 3000 ms. An empty box, or 0, which Interval refuses, starts nothing
+                ' and puts the caption back.
+                Try
+                    Dim ms As Integer = Convert.ToInt16(txtAutoReadTime.Text)
+                    m_TimerRead.Interval = 1000 * ms
+                Catch ex As Exception
+                    btnRead.Text = "Read"
+                    frmMain.ShowTssl("Invalid auto read time")
+                    Exit Sub
+                End Try
                 ' Reads once before the timer starts, so values appear at once rather than one
                 ' interval later.
                 Call readAIOInfo()
 
                 m_TimerRead.Enabled = True
-                m_TimerRead.Interval = 1000 * ms
                 m_TimerRead.Start()
                 ' The checkbox and interval box stay disabled while reading repeats, so the
                 ' caption and the checked state cannot drift apart.
@@ -232,7 +241,6 @@ Public Class frmAIOMonitor
             ' After a single read, the Dly timer calls frmMain.ShowTssl with an empty string 2000
             ' ms later.
             Call readAIOInfo()
-            AddHandler m_TimerDly.Tick, AddressOf onTimerDlyTick
             m_TimerDly.Enabled = True
             m_TimerDly.Interval = 2000
             m_TimerDly.Start()
@@ -274,6 +282,8 @@ Public Class frmAIOMonitor
         If (frmMain.aoMonitorCnt > 0) Then
             frmMain.aoMonitorCnt -= 1
         End If
+        ' Auto read ends with the window.
+        m_TimerRead.Dispose()
     End Sub
 
     Private Sub txtAutoReadTime_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAutoReadTime.KeyDown

@@ -107,7 +107,7 @@ Public Class frmAOScale
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-
+        AddHandler m_TimerDly.Tick, New EventHandler(AddressOf onTimerDlyTick)
     End Sub
     Private Sub getAOType(ByVal str As String)
         Dim type As String = ""
@@ -203,8 +203,7 @@ Public Class frmAOScale
             Case Else
                 aoCH = AOINFOCH1
         End Select
-        ' Errors are swallowed, so after a failed read the text boxes keep whatever they showed
-        ' before.
+        ' An error is shown in the status bar; the text boxes keep whatever they showed before.
         Try
             str = "RREG" & aoCH
             strInfo = frmMain.SendCommand(str, -1, -1)
@@ -215,9 +214,9 @@ Public Class frmAOScale
             getAOMinScaleOut(strInfo)
             Call frmMain.WaitPort()
         Catch ex As Exception
+            frmMain.ShowTssl("Can't read data from module")
         End Try
         ' After 2 seconds the tick handler clears the status text on the main form.
-        AddHandler m_TimerDly.Tick, New EventHandler(AddressOf onTimerDlyTick)
         m_TimerDly.Enabled = True
         m_TimerDly.Interval = 2000
         m_TimerDly.Start()
@@ -369,11 +368,13 @@ Public Class frmAOScale
     End Function
     ''' <summary>
     ''' Parameter order is max before min. The writes still go out min in, max in, min out, max out.
+    ''' Returns False when the module did not answer OK to one of them.
     ''' </summary>
-    Private Sub writeScale(ByVal ch As String, ByVal type As String, ByVal maxIn As String, ByVal minIn As String, ByVal maxOut As String, ByVal minOut As String)
+    Private Function writeScale(ByVal ch As String, ByVal type As String, ByVal maxIn As String, ByVal minIn As String, ByVal maxOut As String, ByVal minOut As String) As Boolean
+        Dim writeOK As Boolean = True
         Dim addrMinMemory As String
         Dim addrMaxMemory As String
-        Dim str As String
+        Dim str As String = ""
         Dim strVal As String
 
         addrMinMemory = getMinScaleAddr(DIRECTION.SCALEIN, ch)
@@ -387,6 +388,7 @@ Public Class frmAOScale
             Call frmMain.WaitPort()
         Catch ex As Exception
         End Try
+        If str <> "OK" Then writeOK = False
 
         strVal = wfunc.FloatToHexStr(maxIn)
         Try
@@ -395,6 +397,7 @@ Public Class frmAOScale
             Call frmMain.WaitPort()
         Catch ex As Exception
         End Try
+        If str <> "OK" Then writeOK = False
 
         addrMinMemory = getMinScaleAddr(DIRECTION.SCALEOUT, ch)
         addrMaxMemory = getMaxScaleAddr(DIRECTION.SCALEOUT, ch)
@@ -406,6 +409,7 @@ Public Class frmAOScale
             Call frmMain.WaitPort()
         Catch ex As Exception
         End Try
+        If str <> "OK" Then writeOK = False
 
         strVal = wfunc.FloatToHexStr(maxOut)
         Try
@@ -414,11 +418,13 @@ Public Class frmAOScale
             Call frmMain.WaitPort()
         Catch ex As Exception
         End Try
+        If str <> "OK" Then writeOK = False
         ' Same 2-second status clear as after a read.
         m_TimerDly.Enabled = True
         m_TimerDly.Interval = 2000
         m_TimerDly.Start()
-    End Sub
+        Return writeOK
+    End Function
     Private Sub btnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSet.Click
         Dim minIn As String
         Dim maxIn As String
@@ -435,9 +441,17 @@ Public Class frmAOScale
 
         ' Arguments are passed in writeScale's max/min order, not in the order the text boxes were
         ' read.
-        writeScale(m_aoCH, m_aoType, maxIn, minIn, maxOut, minOut)
-        ' SVCR is sent after all four writes so the device saves the new scaling. It is sent even
-        ' if a write failed, because those errors are swallowed.
+        ' SVCR is sent after all four writes so the device saves the new scaling, and only when
+        ' every write succeeded. A box that holds no number throws before the write that needs it.
+        Try
+            If writeScale(m_aoCH, m_aoType, maxIn, minIn, maxOut, minOut) = False Then
+                MessageBox.Show("Can't write data to module", "!Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "!Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         str = "SVCR"
         Try
             str = frmMain.SendCommand(str, -1, -1)

@@ -97,11 +97,10 @@ Public Class frmAOTest
         'send command and wait for response
         rltStr = "WREG" + AoBypasCh + en
 
-        ' A True result only means SendCommand returned without throwing. The reply text is not
-        ' checked.
+        ' True only when the module answers OK.
         Try
             rltStr = frmMain.SendCommand(rltStr, -1, -1)
-            retVal = True
+            retVal = (rltStr = "OK")
         Catch
             retVal = False
         End Try
@@ -131,7 +130,7 @@ Public Class frmAOTest
 
         Try
             rltStr = frmMain.SendCommand(rltStr, -1, -1)
-            retVal = True
+            retVal = (rltStr = "OK")
         Catch
             retVal = False
         End Try
@@ -160,6 +159,7 @@ Public Class frmAOTest
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        AddHandler Me.m_TimerDly.Tick, New EventHandler(AddressOf onTimerDlyTick)
     End Sub
 
     Private Sub getAOType(ByVal str As String)
@@ -297,9 +297,8 @@ Public Class frmAOTest
                 aoAdr = AOINFOCH1
         End Select 'send command and wait for response
 
-        ' Any exception is swallowed, so the boxes keep their previous values. A failure partway
-        ' through leaves the earlier fields updated and the later ones stale. WaitPort runs only
-        ' when every step succeeds.
+        ' An exception is shown in the status bar; a failure partway through leaves the earlier
+        ' fields updated and the later ones stale. WaitPort runs only when every step succeeds.
         Try
             rltStr = "RREG" + aoAdr
             rltStr = frmMain.SendCommand(rltStr, -1, -1)
@@ -312,11 +311,10 @@ Public Class frmAOTest
 
             frmMain.WaitPort()
         Catch exp As Exception
-
+            frmMain.ShowTssl("Can't read data from module")
         End Try
 
         ' defined delayed timer
-        AddHandler Me.m_TimerDly.Tick, New EventHandler(AddressOf onTimerDlyTick)
         ' The status strip text is cleared 2 s after each read or set.
         m_TimerDly.Interval = 2000
         m_TimerDly.Enabled = True
@@ -346,13 +344,18 @@ Public Class frmAOTest
         Dim simval As String
 
         ' These values come from the displayed text boxes, not from the raw register. Text that
-        ' cannot be parsed throws here, before anything is sent to the module.
-        m_aoMaxScaleIn = Convert.ToSingle(txtMaxScaleIn.Text)
-        m_aoMinScaleIn = Convert.ToSingle(txtMinScaleIn.Text)
-        m_aoMaxScaleOut = Convert.ToSingle(txtMaxScaleOut.Text)
-        m_aoMinScaleOut = Convert.ToSingle(txtMinScaleOut.Text)
+        ' cannot be parsed is reported here, before anything is sent to the module.
+        Try
+            m_aoMaxScaleIn = Convert.ToSingle(txtMaxScaleIn.Text)
+            m_aoMinScaleIn = Convert.ToSingle(txtMinScaleIn.Text)
+            m_aoMaxScaleOut = Convert.ToSingle(txtMaxScaleOut.Text)
+            m_aoMinScaleOut = Convert.ToSingle(txtMinScaleOut.Text)
 
-        m_aoValIn = Convert.ToSingle(txtInValue.Text)
+            m_aoValIn = Convert.ToSingle(txtInValue.Text)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "!Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
 
         ' A zero input span would divide by zero, so the whole compute-and-write step is skipped
         ' and only the status timer restarts. Example: in 0..100, out 4..20, value 50 gives
@@ -370,8 +373,8 @@ Public Class frmAOTest
             ' convert to hex format happy flow here  
             simval = wfunc.FloatToHexStr(m_aoValIn.ToString)
 
-            ' The sim value is written only after the bypass write returns without an exception.
-            ' If the bypass write fails, the sim register is left untouched.
+            ' The sim value is written only after the module accepts the bypass write. If the
+            ' bypass write fails, the sim register is left untouched.
             If (setBypassEn(cmbAOCH.Text, en) = True) Then
                 If setSimVal(cmbAOCH.Text, simval) = True Then
                     'output simulation done
@@ -384,7 +387,6 @@ Public Class frmAOTest
         End If
 
         ' defined delayed timer
-        AddHandler Me.m_TimerDly.Tick, New EventHandler(AddressOf onTimerDlyTick)
         m_TimerDly.Interval = 2000
         m_TimerDly.Enabled = True
         m_TimerDly.Start()

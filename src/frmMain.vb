@@ -387,8 +387,8 @@ Public Class frmMain
 
     ''' <summary>
     ''' Finds the module's COM port, opens it at 9600 8N1 and probes it with RREG00000040 under a
-    ''' 200 ms timeout; all identity fields are cut from that one reply. An empty probe reply closes
-    ''' the port again.
+    ''' 200 ms timeout; all identity fields are cut from that one reply. An empty probe reply, or an
+    ''' error after the port opened, closes the port again.
     ''' </summary>
     Private Function OpenUSBPort() As Boolean
         Try
@@ -468,6 +468,9 @@ Public Class frmMain
         Catch ex As Exception
             MessageBox.Show("Error! Func OpenUSBPort : " & ex.Message, "Error! - " & ProgramName, MessageBoxButtons.OK)
             ShowTssl("Error! Function OpenPort." & ex.Message)
+            If Me.SerialPort1.IsOpen = True Then
+                Me.SerialPort1.Close()
+            End If
 
             Return False
 
@@ -494,7 +497,8 @@ Public Class frmMain
             If strBuff = waitforreboot Then
                 ' Keeps the reboot notice up for 20 s instead of the designer's 2 s.
                 tmrClr.Interval = 20000
-
+            Else
+                tmrClr.Interval = 2000
             End If
 
             ToolStripStatusLabel3.Text = strBuff
@@ -710,6 +714,7 @@ Public Class frmMain
 
         Call ShowTssl("")
 
+        myfrmAbout.Dispose()
         myfrmAbout = Nothing
 
     End Sub
@@ -992,8 +997,8 @@ Public Class frmMain
 
     ''' <summary>
     ''' Writes the types, then the burnout values, then the enables, and sends SVCR last so it
-    ''' follows every register write. The replies are not examined, and SendCommand returns ""
-    ''' rather than throwing, so this returns True unless an exception escapes.
+    ''' follows every register write. Each reply must be OK: at the first other reply (SendCommand
+    ''' returns "" rather than throwing) this returns False and sends nothing more.
     ''' </summary>
     Private Function WriteModule() As Boolean
         Try
@@ -1004,70 +1009,70 @@ Public Class frmMain
             strSend = ""
             strAdd = GetAOType(cmbType1)
             strSend = "WREG" & AOTYPE1 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
 
             strAdd = GetAOType(cmbType2)
             strSend = "WREG" & AOTYPE2 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
 
             strAdd = GetAOType(cmbType3)
             strSend = "WREG" & AOTYPE3 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
 
             strAdd = GetAOType(cmbType4)
             strSend = "WREG" & AOTYPE4 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             'Write Burnout Value
             strAdd = GetBurnOutValue(NumUpdowCh1)
             strSend = "WREG" & AOINFOBURNOUT1 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strAdd = GetBurnOutValue(NumUpdowCh2)
             strSend = "WREG" & AOINFOBURNOUT2 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strAdd = GetBurnOutValue(NumUpdowCh3)
             strSend = "WREG" & AOINFOBURNOUT3 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strAdd = GetBurnOutValue(NumUpdowCh4)
             strSend = "WREG" & AOINFOBURNOUT4 & strAdd
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strEn = GetBurnOutEn(chkCh1)
             strSend = "WREG" & AOINFOBURNOUTEN1 & strEn
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strEn = GetBurnOutEn(chkCh2)
             strSend = "WREG" & AOINFOBURNOUTEN2 & strEn
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strEn = GetBurnOutEn(chkCh3)
             strSend = "WREG" & AOINFOBURNOUTEN3 & strEn
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strEn = GetBurnOutEn(chkCh4)
             strSend = "WREG" & AOINFOBURNOUTEN4 & strEn
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             strSend = "SVCR"
-            strSend = SendCommand(strSend)
+            If SendCommand(strSend) <> "OK" Then Return False
             Call WaitPort()
 
             Return True

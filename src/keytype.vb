@@ -110,7 +110,7 @@ Public Class keytype
                             ElseIf e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 Then
                                 txtbox.Text &= (Convert.ToChar(e.KeyValue)).ToString()
                                 txtbox.SelectionStart = txtbox.Text.Length
-                            ElseIf e.KeyCode = Keys.Decimal Then
+                            ElseIf e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.OemPeriod Then
                                 If chkFloat = False Then
                                     chkFloat = True
                                     txtbox.Text &= "."
@@ -164,10 +164,13 @@ Public Class keytype
                 ' E.g. selecting "23" in "12345" (start 1, length 2) leaves "145"; the key is then
                 ' appended after "5".
                 txtbox.Text = txtbox.Text.Remove(pos, Len)
+                txtbox.SelectionStart = pos
             End If
+            chkFloat = txtbox.Text.Contains(".")
 
-            ' The key is applied only while the shortened text is under MaxLength.
-            If txtbox.Text.Length < txtbox.MaxLength Then
+            ' The key is applied only while the shortened text is under MaxLength; Backspace only
+            ' removes the selection.
+            If txtbox.Text.Length < txtbox.MaxLength AndAlso e.KeyCode <> Keys.Back Then
 
                 ' Each type follows the same rules as the no-selection branch above.
                 Select Case type
@@ -208,7 +211,7 @@ Public Class keytype
                             ElseIf e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9 Then
                                 txtbox.Text &= (Convert.ToChar(e.KeyValue)).ToString()
                                 txtbox.SelectionStart = txtbox.Text.Length
-                            ElseIf e.KeyCode = Keys.Decimal Then
+                            ElseIf e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.OemPeriod Then
                                 If chkFloat = False Then
                                     chkFloat = True
                                     txtbox.Text &= "."

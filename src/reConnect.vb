@@ -28,19 +28,21 @@ Public Class reConnect
         m_comm = comm
         m_Timer = New Timer()
         m_TimerDly = New Timer()
+        AddHandler m_Timer.Tick, AddressOf onTimerTick
+        AddHandler m_TimerDly.Tick, AddressOf onTimerDlyTick
     End Sub
     Public Sub reconnect(ByVal TimeOutCallback As TimeOutDelegate)
 
 
-        AddHandler m_Timer.Tick, AddressOf onTimerTick
-        AddHandler m_TimerDly.Tick, AddressOf onTimerDlyTick
         m_delegateTimeOut = TimeOutCallback
         ' Status stays ERR until a tick either finds the port (OK) or gives up (TIMEOUT).
         m_reconstatus = RECONSTATUS.ERR
+        m_TimerCount = 0
         m_Timer.Interval = 1000
         m_Timer.Enabled = True
+        ' The 5 s delay starts only once a tick has found the port.
         m_TimerDly.Interval = 5000
-        m_TimerDly.Enabled = True
+        m_TimerDly.Enabled = False
         m_Timer.Start()
     End Sub
 
@@ -63,7 +65,9 @@ Public Class reConnect
     End Property
 
     Private Sub onTimerTick(ByVal source As Object, ByVal e As EventArgs)
-        Dim valueNames = KEYVAL.GetValueNames()
+        ' The SERIALCOMM key may be missing while no serial port is present: open it again until it is.
+        If KEYVAL Is Nothing Then KEYVAL = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("HARDWARE\\DEVICEMAP\\SERIALCOMM")
+        Dim valueNames = If(KEYVAL Is Nothing, New String() {}, KEYVAL.GetValueNames())
         ' At a 1000 ms interval, 15 ticks give the port about 15 seconds to reappear.
         If (m_TimerCount < 15) Then
             For Each valueName In valueNames

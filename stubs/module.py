@@ -36,7 +36,8 @@ def put_float(mem, addr, value):
 
 
 class Module:
-    def __init__(self, index, com, inputs):
+    def __init__(self, index, com, inputs, identity_bytes):
+        self.identity_bytes = identity_bytes
         self.key = "RAO200_%04d" % index
         self.com = "COM%d" % com
         self.mem = bytearray(0x400)
@@ -76,6 +77,8 @@ class Module:
                 addr, count = int(command[4:8], 16), int(command[8:12], 16)
             if command.startswith("RREG"):
                 self.compute_outputs()
+                if addr == 0:
+                    count = min(count, self.identity_bytes)
                 return bytes(self.mem[addr:addr + count]).hex().upper()
             if command.startswith("WREG"):
                 data = bytes.fromhex(command[12:12 + 2 * count])
@@ -119,13 +122,15 @@ def main():
     parser.add_argument("--modules", type=int, default=1, help="how many modules (default 1)")
     parser.add_argument("--com", type=int, default=10, help="COM number of the first module (default 10)")
     parser.add_argument("--inputs", default="12.5,25,50,75", help="the four input values")
+    parser.add_argument("--identity-bytes", type=int, default=0x40,
+                        help="answer a read at address 0 (the identity) with at most this many bytes")
     parser.add_argument("--dir", default=".", help="folder for the COM<n> links (default: here)")
     parser.add_argument("--registry", default=os.environ.get("MONO_REGISTRY_PATH"), help="Mono's registry store")
     args = parser.parse_args()
     if not args.registry:
         parser.error("--registry or MONO_REGISTRY_PATH is needed")
     inputs = [float(v) for v in args.inputs.split(",")]
-    modules = [Module(n + 1, args.com + n, inputs) for n in range(args.modules)]
+    modules = [Module(n + 1, args.com + n, inputs, args.identity_bytes) for n in range(args.modules)]
 
     machine = os.path.join(args.registry, "LocalMachine")
     usb = os.path.join(machine, *USB_KEY)

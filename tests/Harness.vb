@@ -13,9 +13,9 @@ Public NotInheritable Class StandIn
 
     Private ReadOnly moduleProcess As Process
 
-    Public Sub New(Optional ByVal modules As Integer = 1)
+    Public Sub New(Optional ByVal modules As Integer = 1, Optional ByVal identityBytes As Integer = &H40)
         Dim script As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "module.py"))
-        Dim info As New ProcessStartInfo("python3", """" & script & """ --modules " & modules)
+        Dim info As New ProcessStartInfo("python3", """" & script & """ --modules " & modules & " --identity-bytes " & identityBytes)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         moduleProcess = Process.Start(info)
@@ -28,7 +28,19 @@ Public NotInheritable Class StandIn
         Next
     End Sub
 
+    ''' <summary>
+    ''' Stops the module answering (SIGSTOP) until Answering; what is sent meanwhile waits for it.
+    ''' </summary>
+    Public Sub Silent()
+        Process.Start("kill", "-STOP " & moduleProcess.Id).WaitForExit()
+    End Sub
+
+    Public Sub Answering()
+        Process.Start("kill", "-CONT " & moduleProcess.Id).WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        Answering()
         Process.Start("kill", moduleProcess.Id.ToString()).WaitForExit()
         moduleProcess.WaitForExit()
     End Sub

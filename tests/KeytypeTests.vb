@@ -32,6 +32,8 @@ Public Class KeytypeTests
     <Fact>
     Public Sub Float_keys_take_one_point()
         Assert.Equal("-1.25", Typed(FLOAT_TYPE, "", Keys.Subtract, Keys.D1, Keys.Decimal, Keys.D2, Keys.Decimal, Keys.NumPad5))
+        ' The main keyboard's period is a point too.
+        Assert.Equal("2.5", Typed(FLOAT_TYPE, "", Keys.D2, Keys.OemPeriod, Keys.OemPeriod, Keys.D5))
         Assert.Equal("", Typed(FLOAT_TYPE, "1.5", Keys.A))
     End Sub
 
@@ -67,6 +69,10 @@ Public Class KeytypeTests
         box.Select(1, 2)
         Call New RAO200.keytype().checkText(box, NUMBER_TYPE, New KeyEventArgs(Keys.D9))
         Assert.Equal("1459", box.Text)
+        ' Backspace only removes the selection.
+        box.Select(1, 2)
+        Call New RAO200.keytype().checkText(box, NUMBER_TYPE, New KeyEventArgs(Keys.Back))
+        Assert.Equal("19", box.Text)
         box.SelectAll()
         Call New RAO200.keytype().checkText(box, FLOAT_TYPE, New KeyEventArgs(Keys.D7))
         Assert.Equal("7", box.Text)

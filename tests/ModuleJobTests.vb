@@ -110,6 +110,22 @@ Public Class ModuleJobTests
     End Sub
 
     <Fact>
+    Public Sub A_short_answer_to_the_probe_fails_Connect_and_frees_the_port()
+        Using New StandIn(identityBytes:=8)
+            Ui.Run(
+                Sub()
+                    Dim main As RAO200.frmMain = Ui.MainWindow()
+                    Dim messages As New List(Of String)
+                    Ui.WhenMessage(messages)
+                    main.tsbCon.PerformClick()
+                    Assert.StartsWith("Error! Func OpenUSBPort : ", messages.Single())
+                    Assert.Equal("Connect", main.tsbCon.Text)
+                    Assert.False(main.SerialPort1.IsOpen)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Disconnect_closes_the_port_and_forgets_the_module()
         Using New StandIn()
             Ui.Run(
@@ -140,7 +156,7 @@ Public Class ModuleJobTests
 
     <Fact>
     Public Sub Write_asks_first_and_saves_what_survives_a_reboot()
-        Using New StandIn()
+        Using device As New StandIn()
             Ui.Run(
                 Sub()
                     Dim main As RAO200.frmMain = Connected()
@@ -159,6 +175,15 @@ Public Class ModuleJobTests
                     Assert.Equal("OK", main.SendCommand("RSTSYS"))
                     main.tsbRead.PerformClick()
                     Assert.Equal(Changed, Shown(main))
+
+                    ' Writes the module does not answer are not taken for success.
+                    messages.Clear()
+                    device.Silent()
+                    Ui.WhenShown(Of RAO200.frmQuestion)(Sub(dialog) dialog.Button1.PerformClick())
+                    Ui.WhenMessage(messages)
+                    main.tsbWrite.PerformClick()
+                    device.Answering()
+                    Assert.Equal({"Not Successfully. Write Module. Please Try Again."}, messages)
                 End Sub)
         End Using
     End Sub
@@ -178,6 +203,34 @@ Public Class ModuleJobTests
                     Assert.True(main.tsbRead.Enabled)
                     main.tsbRead.PerformClick()
                     Assert.Equal(HeldByStandIn, Shown(main))
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Reconnect_waits_for_the_port_and_calls_back_once_each_time()
+        Using New StandIn(modules:=0)
+            Ui.Run(
+                Sub()
+                    ' No serial port at all, so no SERIALCOMM key, until the module's port is back. The
+                    ' key is named as the program names it: Mono keeps a key's values per name.
+                    Const SERIALCOMM As String = "HARDWARE\\DEVICEMAP\\SERIALCOMM"
+                    ' reConnect's timers tick on the main window's thread, as in the program.
+                    Ui.MainWindow()
+                    Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(SERIALCOMM)
+                    Dim waiter As New RAO200.reConnect("COM10")
+                    Dim calls As New List(Of Integer)
+                    waiter.reconnect(Sub() calls.Add(waiter.status))
+                    Ui.Pump(6)
+                    Assert.Empty(calls)
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(SERIALCOMM).SetValue("\Device\USBSER000", "COM10")
+                    Assert.True(Ui.WaitUntil(Function() calls.Count = 1, 8))
+                    waiter.reconnect(Sub() calls.Add(waiter.status))
+                    Assert.True(Ui.WaitUntil(Function() calls.Count = 2, 8))
+                    Ui.Pump(1)
+                    Dim ok As Integer = RAO200.reConnect.RECONSTATUS.OK
+                    Assert.Equal({ok, ok}, calls)
+                    Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(SERIALCOMM)
                 End Sub)
         End Using
     End Sub

@@ -35,7 +35,7 @@ Public Class ToolWindowTests
 
     <Fact>
     Public Sub AO_Scaling_shows_and_sets_a_channel_scaling_that_survives_a_reboot()
-        Using New StandIn()
+        Using device As New StandIn()
             Ui.Run(
                 Sub()
                     Dim main As RAO200.frmMain = ModuleJobTests.Connected()
@@ -56,6 +56,23 @@ Public Class ToolWindowTests
                     window.cmbAOCH.SelectedIndex = 0
                     window.cmbAOCH.SelectedIndex = 1
                     Assert.Equal("Volt -50.0000 20.5000 1.0000 5.0000", Scaling(window))
+
+                    ' An empty box, or writes the module does not answer, are reported and not saved.
+                    Dim messages As New List(Of String)
+                    TypeInto(window.txtMaxScaleOut, Keys.Back)
+                    Ui.WhenMessage(messages)
+                    window.btnSet.PerformClick()
+                    TypeInto(window.txtMaxScaleOut, Keys.D8)
+                    device.Silent()
+                    Ui.WhenMessage(messages)
+                    window.btnSet.PerformClick()
+                    device.Answering()
+                    Assert.Equal({"Input string was not in a correct format.", "Can't write data to module"}, messages)
+                    Ui.Pump(1)
+                    Assert.Equal("OK", main.SendCommand("RSTSYS"))
+                    window.cmbAOCH.SelectedIndex = 0
+                    window.cmbAOCH.SelectedIndex = 1
+                    Assert.Equal("Volt -50.0000 20.5000 1.0000 5.0000", Scaling(window))
                 End Sub)
         End Using
     End Sub
@@ -71,6 +88,14 @@ Public Class ToolWindowTests
                     Dim monitor As RAO200.frmAIOMonitor = Opened(Of RAO200.frmAIOMonitor)(main.tsmiAOMonitoring)
                     Dim window As RAO200.frmAOTest = Opened(Of RAO200.frmAOTest)(main.tsmiAOTest)
                     Assert.Equal("mA 0.0000 100.0000 4.0000 20.0000", Scaling(window))
+
+                    ' An empty value box is reported, and nothing is written.
+                    Dim messages As New List(Of String)
+                    TypeInto(window.txtInValue, Keys.Back)
+                    Ui.WhenMessage(messages)
+                    window.btnSet.PerformClick()
+                    Assert.Equal({"Input string was not in a correct format."}, messages)
+                    Assert.Equal("00", main.SendCommand("RREG01B40001"))
 
                     TypeInto(window.txtInValue, Keys.D5, Keys.D0)
                     window.btnSet.PerformClick()
@@ -107,6 +132,12 @@ Public Class ToolWindowTests
                     monitor.chkAutoRead.Checked = True
                     TypeInto(monitor.txtAutoReadTime, Keys.D1, Keys.Decimal)
                     Assert.Equal("", monitor.txtAutoReadTime.Text)
+                    ' An empty interval or 0 starts no auto read.
+                    monitor.btnRead.PerformClick()
+                    Assert.Equal("Read", monitor.btnRead.Text)
+                    TypeInto(monitor.txtAutoReadTime, Keys.D0)
+                    monitor.btnRead.PerformClick()
+                    Assert.Equal("Read", monitor.btnRead.Text)
                     TypeInto(monitor.txtAutoReadTime, Keys.D1)
                     monitor.btnRead.PerformClick()
                     Assert.Equal("Stop Read", monitor.btnRead.Text)
@@ -120,6 +151,13 @@ Public Class ToolWindowTests
                     main.SendCommand("WREG0274000100")
                     Ui.Pump(2)
                     Assert.Equal("5.0000", monitor.txtOutput4.Text)
+
+                    ' Closing the window ends auto read.
+                    monitor.btnRead.PerformClick()
+                    monitor.Close()
+                    main.ToolStripStatusLabel3.Text = ""
+                    Ui.Pump(2.5)
+                    Assert.Equal("", main.ToolStripStatusLabel3.Text)
                 End Sub)
         End Using
     End Sub
