@@ -8,7 +8,7 @@ Public Class frmAOTest
         HEX_TYPE = 3
     End Enum
 
-#Region "CONSTANO DATA DEFINE"
+#Region "CONSTANT DATA DEFINE"
     'ao infomation map address 
     Private Const AOINFOCH1 = "01800040"
     Private Const AOINFOCH2 = "01C00040"
@@ -321,7 +321,7 @@ Public Class frmAOTest
         m_TimerDly.Start()
     End Sub
 
-    Private Sub frmAOMonitor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAOTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'getting ao ch
         m_aoCH = cmbAOCH.Text
 
@@ -403,7 +403,7 @@ Public Class frmAOTest
 
     End Sub
 
-    Private Sub frmAOMonitor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmAOTest_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim en As String = "00"
 
         ' The integers become the strings "1" to "4" through implicit conversion, so they match
