@@ -55,8 +55,8 @@ Public Class frmAOScale
     Private Const AOINFODECIMALPOINTLN As Integer = 2
     Private Const AOINFOTYPEST As Integer = 2
     Private Const AOINFOTYPELN As Integer = 2
-    Private Const AOINORESV0ST As Integer = 4
-    Private Const AOINORESV0LN As Integer = 4
+    Private Const AOINFORESV0ST As Integer = 4
+    Private Const AOINFORESV0LN As Integer = 4
     Private Const AOINFOMAXSCLINST As Integer = 8
     Private Const AOINFOMAXSCLINLN As Integer = 8
     Private Const AOINFOMINSCLINST As Integer = 16
@@ -114,10 +114,10 @@ Public Class frmAOScale
         ' Padding with "0" keeps Substring from throwing on a short or empty reply. Type is
         ' characters 2-3, so at least 4 characters are needed. A Nothing reply still throws here,
         ' and the Try in readAOInfo catches it.
-        While str.Length < 4
+        While str.Length < (AOINFOTYPEST + AOINFOTYPELN)
             str = str.Insert(str.Length, "0")
         End While
-        type = str.Substring(2, 2)
+        type = str.Substring(AOINFOTYPEST, AOINFOTYPELN)
         ' Only "01" means mA. Every other code, including padded zeros, shows as Volt.
         Select Case type
             Case "00"

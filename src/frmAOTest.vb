@@ -41,8 +41,8 @@ Public Class frmAOTest
     Private Const AOINFODECIMALPOINTLN = 2
     Private Const AOINFOTYPEST = 2
     Private Const AOINFOTYPELN = 2
-    Private Const AOINORESV0ST = 4
-    Private Const AOINORESV0LN = 4
+    Private Const AOINFORESV0ST = 4
+    Private Const AOINFORESV0LN = 4
     Private Const AOINFOMAXSCLINST = 8
     Private Const AOINFOMAXSCLINLN = 8
     Private Const AOINFOMINSCLINST = 16
@@ -167,7 +167,7 @@ Public Class frmAOTest
 
         ' The reply is padded with "0" to cover the type field (chars 2-3), so a short or empty
         ' reply reads as type "00" instead of throwing.
-        Do While str.Length < 4
+        Do While str.Length < (AOINFOTYPEST + AOINFOTYPELN)
             str = str.Insert(str.Length, "0")
         Loop
 
@@ -187,12 +187,10 @@ Public Class frmAOTest
 
     Private Sub getAOMaxScaleIn(ByVal str As String)
         Dim infoText As String = ""
-        Dim fp_max As String = ""
-        Dim fp_min As String = ""
 
         ' Padding to 16 covers the field at 8..15. Each getter below pads to the end of its own
         ' field, so a short reply yields zeros rather than an exception.
-        Do While str.Length < 16
+        Do While str.Length < (AOINFOMAXSCLINST + AOINFOMAXSCLINLN)
             str = str.Insert(str.Length, "0")
         Loop
 
@@ -211,8 +209,6 @@ Public Class frmAOTest
 
     Private Sub getAOMinScaleIn(ByVal str As String)
         Dim infoText As String = ""
-        Dim fp_max As String = ""
-        Dim fp_min As String = ""
 
         ' Padding to 24 covers the field at 16..23. The next field's start is used as the end of
         ' this one.
@@ -236,8 +232,6 @@ Public Class frmAOTest
 
     Private Sub getAOMaxScaleOut(ByVal str As String)
         Dim infoText As String = ""
-        Dim fp_max As String = ""
-        Dim fp_min As String = ""
 
         ' Padding to 32 covers the field at 24..31.
         Do While str.Length < (AOINFOMINSCLOUTST)
@@ -259,8 +253,6 @@ Public Class frmAOTest
 
     Private Sub getAOMinScaleOut(ByVal str As String)
         Dim infoText As String = ""
-        Dim fp_max As String = ""
-        Dim fp_min As String = ""
 
         ' Padding to 40 covers the field at 32..39.
         Do While str.Length < (AOINFOBURNOUTST)
