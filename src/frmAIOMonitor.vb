@@ -54,7 +54,7 @@ Public Class frmAIOMonitor
     ''' </summary>
     Private Sub getInputCH1(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 8)
+        Do Until (aioData.Length >= AOINFOINPUTCH1ST + AOINFOINPUTCH1LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOINPUTCH1ST, AOINFOINPUTCH1LN)
@@ -67,7 +67,7 @@ Public Class frmAIOMonitor
 
     Private Sub getInputCH2(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 16)
+        Do Until (aioData.Length >= AOINFOINPUTCH2ST + AOINFOINPUTCH2LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOINPUTCH2ST, AOINFOINPUTCH2LN)
@@ -79,7 +79,7 @@ Public Class frmAIOMonitor
 
     Private Sub getInputCH3(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 24)
+        Do Until (aioData.Length >= AOINFOINPUTCH3ST + AOINFOINPUTCH3LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOINPUTCH3ST, AOINFOINPUTCH3LN)
@@ -91,7 +91,7 @@ Public Class frmAIOMonitor
 
     Private Sub getInputCH4(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 32)
+        Do Until (aioData.Length >= AOINFOINPUTCH4ST + AOINFOINPUTCH4LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOINPUTCH4ST, AOINFOINPUTCH4LN)
@@ -103,7 +103,7 @@ Public Class frmAIOMonitor
 
     Private Sub getOutputCH1(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 8)
+        Do Until (aioData.Length >= AOINFOOUTPUTCH1ST + AOINFOOUTPUTCH1LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOOUTPUTCH1ST, AOINFOOUTPUTCH1LN)
@@ -115,7 +115,7 @@ Public Class frmAIOMonitor
 
     Private Sub getOutputCH2(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 16)
+        Do Until (aioData.Length >= AOINFOOUTPUTCH2ST + AOINFOOUTPUTCH2LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOOUTPUTCH2ST, AOINFOOUTPUTCH2LN)
@@ -127,7 +127,7 @@ Public Class frmAIOMonitor
 
     Private Sub getOutputCH3(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 24)
+        Do Until (aioData.Length >= AOINFOOUTPUTCH3ST + AOINFOOUTPUTCH3LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOOUTPUTCH3ST, AOINFOOUTPUTCH3LN)
@@ -139,7 +139,7 @@ Public Class frmAIOMonitor
 
     Private Sub getOutputCH4(ByVal str As String)
         Dim aioData As String = str
-        Do Until (aioData.Length >= 32)
+        Do Until (aioData.Length >= AOINFOOUTPUTCH4ST + AOINFOOUTPUTCH4LN)
             aioData = aioData.Insert(aioData.Length, "0")
         Loop
         aioData = aioData.Substring(AOINFOOUTPUTCH4ST, AOINFOOUTPUTCH4LN)
