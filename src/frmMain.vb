@@ -16,7 +16,7 @@ Public Class frmMain
     Public Const FIRMWAREST As Integer = 24
     Public Const FIRMWARELN As Integer = 16
     Public Const HARDWAREST As Integer = 40
-    Public Const HAEDWARELN As Integer = 12
+    Public Const HARDWARELN As Integer = 12
     Public Const SERIALNUMST As Integer = 52
     Public Const SERIALNUMLN As Integer = 16
 
@@ -84,9 +84,9 @@ Public Class frmMain
     Private rbstatus As Boolean = False
     Dim wfunc As New functions.wisfuncs
 
-    Dim MAXAOSCALESTANCE As Integer = 1
-    Dim MAXAOTESTSTANCE As Integer = 1
-    Dim MAXAOMONITORSTANCE As Integer = 1
+    Dim MAXAOSCALEINSTANCE As Integer = 1
+    Dim MAXAOTESTINSTANCE As Integer = 1
+    Dim MAXAOMONITORINSTANCE As Integer = 1
 
     Private m_frmAOTest As frmAOTest
     Private m_frmAOMonitor As frmAIOMonitor
@@ -371,8 +371,8 @@ Public Class frmMain
         GetserialNumber = sInfo 'Read & Write
 
         If GetserialNumber = "" Then
-            ' 68 is SERIALNUMST + SERIALNUMLN, the end of the serial field.
-            While GetserialNumber.Length < 68
+            ' Pads to the end of the serial field.
+            While GetserialNumber.Length < SERIALNUMST + SERIALNUMLN
                 GetserialNumber = GetserialNumber.Insert(GetserialNumber.Length, "0")
 
             End While
@@ -766,7 +766,7 @@ Public Class frmMain
 
 
         If strbuf = "" Then
-            While strbuf.Length < 8
+            While strbuf.Length < AOINFOBURNOUTLN
                 strbuf = strbuf.Insert(strbuf.Length, "0")
 
             End While
@@ -798,7 +798,7 @@ Public Class frmMain
 
         If strbuf = "" Then
 
-            While strbuf.Length < 2
+            While strbuf.Length < AOTYPEST + AOTYPELN
                 strbuf = strbuf.Insert(strbuf.Length, "0")
             End While
 
@@ -852,7 +852,7 @@ Public Class frmMain
         strbuf = str
 
         If strbuf = "" Then
-            While strbuf.Length < 2
+            While strbuf.Length < AOINFOBURNOUTENLN
                 strbuf = strbuf.Insert(strbuf.Length, "0")
 
             End While
@@ -1293,18 +1293,16 @@ Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Status 0 reopens SerialPort1 with the settings it had before the reboot and restores the
-    ''' connected UI; 1 and 2 only report an error. comRecon is set for every status, which releases
-    ''' waitForRecon.
+    ''' Status OK reopens SerialPort1 with the settings it had before the reboot and restores the
+    ''' connected UI; ERR and TIMEOUT only report an error. comRecon is set for every status, which
+    ''' releases waitForRecon.
     ''' </summary>
     Private Sub comReconnectCallback()
 
         Select Case reComConnect.status
-            Case 0
+            Case reConnect.RECONSTATUS.OK
 
-                Dim result As MsgBoxResult
-
-                result = MessageBox.Show("Reboot module had completed", "Information", MessageBoxButtons.OK)
+                MessageBox.Show("Reboot module had completed", "Information", MessageBoxButtons.OK)
 
 
                 Try
@@ -1319,10 +1317,10 @@ Public Class frmMain
 
                 End Try
 
-            Case 1
+            Case reConnect.RECONSTATUS.ERR
 
                 MessageBox.Show("Reboot is Error.", "Reboot Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Case 2
+            Case reConnect.RECONSTATUS.TIMEOUT
 
                 MessageBox.Show("Reboot is Error.", "Reboot Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -1428,12 +1426,12 @@ Public Class frmMain
 
 
     ''' <summary>
-    ''' At most MAXAOTESTSTANCE (1) instance. The count is raised here and lowered only through
+    ''' At most MAXAOTESTINSTANCE (1) instance. The count is raised here and lowered only through
     ''' aoTestCnt, so at the limit the menu does nothing. The form shares the already open
     ''' SerialPort1 with this one.
     ''' </summary>
     Private Sub tsmiAOTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOTest.Click
-        If m_frmAOTestCnt < MAXAOTESTSTANCE Then
+        If m_frmAOTestCnt < MAXAOTESTINSTANCE Then
             m_frmAOTest = New frmAOTest(SerialPort1)
             m_frmAOTest.Show()
             m_frmAOTestCnt = m_frmAOTestCnt + 1
@@ -1446,7 +1444,7 @@ Public Class frmMain
     ''' Same single-instance rule, counted in aoScalingCnt.
     ''' </summary>
     Private Sub tsmiAOScaling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOScaling.Click
-        If m_frmAOScaleCnt < MAXAOSCALESTANCE Then
+        If m_frmAOScaleCnt < MAXAOSCALEINSTANCE Then
             m_frmAOScaling = New frmAOScale(SerialPort1)
             m_frmAOScaling.Show()
             m_frmAOScaleCnt = m_frmAOScaleCnt + 1
@@ -1459,7 +1457,7 @@ Public Class frmMain
     Private Sub tsmiAOMonitoring_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAOMonitoring.Click
 
         ' Same single-instance rule, counted in aoMonitorCnt.
-        If m_frmAOMonitorCnt < MAXAOMONITORSTANCE Then
+        If m_frmAOMonitorCnt < MAXAOMONITORINSTANCE Then
             m_frmAOMonitor = New frmAIOMonitor(SerialPort1)
             m_frmAOMonitor.Show()
             m_frmAOMonitorCnt = m_frmAOMonitorCnt + 1
