@@ -52,7 +52,7 @@ Partial Class frmMain
         Me.NumUpdowCh4 = New System.Windows.Forms.NumericUpDown
         Me.chkCh1 = New System.Windows.Forms.CheckBox
         Me.Label2 = New System.Windows.Forms.Label
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
         Me.msp1 = New System.Windows.Forms.MenuStrip
         Me.tsmiFile = New System.Windows.Forms.ToolStripMenuItem
@@ -76,7 +76,7 @@ Partial Class frmMain
         CType(Me.NumUpdowCh1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NumUpdowCh3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.NumUpdowCh4, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.ToolStripStatusLabel2.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
         Me.msp1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -96,7 +96,7 @@ Partial Class frmMain
         Me.PnlBase.Controls.Add(Me.tspTool)
         Me.PnlBase.Controls.Add(Me.GroupBox2)
         Me.PnlBase.Controls.Add(Me.GroupBox1)
-        Me.PnlBase.Controls.Add(Me.ToolStripStatusLabel2)
+        Me.PnlBase.Controls.Add(Me.StatusStrip1)
         Me.PnlBase.Controls.Add(Me.msp1)
         Me.PnlBase.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PnlBase.Location = New System.Drawing.Point(0, 0)
@@ -417,16 +417,16 @@ Partial Class frmMain
         Me.Label2.TabIndex = 261
         Me.Label2.Text = "% of Output"
         '
-        'ToolStripStatusLabel2
+        'StatusStrip1
         '
-        Me.ToolStripStatusLabel2.AutoSize = False
-        Me.ToolStripStatusLabel2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
-        Me.ToolStripStatusLabel2.Location = New System.Drawing.Point(0, 249)
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Padding = New System.Windows.Forms.Padding(1, 0, 19, 0)
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(405, 27)
-        Me.ToolStripStatusLabel2.TabIndex = 68
-        Me.ToolStripStatusLabel2.Text = "StatusStrip1"
+        Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 249)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Padding = New System.Windows.Forms.Padding(1, 0, 19, 0)
+        Me.StatusStrip1.Size = New System.Drawing.Size(405, 27)
+        Me.StatusStrip1.TabIndex = 68
+        Me.StatusStrip1.Text = "StatusStrip1"
         '
         'ToolStripStatusLabel3
         '
@@ -568,8 +568,8 @@ Partial Class frmMain
         CType(Me.NumUpdowCh1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NumUpdowCh3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.NumUpdowCh4, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.ToolStripStatusLabel2.ResumeLayout(False)
-        Me.ToolStripStatusLabel2.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
         Me.msp1.ResumeLayout(False)
         Me.msp1.PerformLayout()
         Me.ResumeLayout(False)
@@ -579,7 +579,7 @@ Partial Class frmMain
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
     Friend WithEvents PnlBase As System.Windows.Forms.Panel
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents chkCh1 As System.Windows.Forms.CheckBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
