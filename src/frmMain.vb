@@ -759,7 +759,7 @@ Public Class frmMain
     ''' Takes the first AOINFOBURNOUTLN (8) hex characters of the reply as a float. Only an empty
     ''' reply is padded; a shorter non-empty one makes Substring throw.
     ''' </summary>
-    Private Sub GetAoBurnoutVal(ByVal str As String, ByRef numer As NumericUpDown)
+    Private Sub ReadAoBurnoutVal(ByVal str As String, ByRef numer As NumericUpDown)
 
         Dim strbuf As String
         strbuf = str
@@ -846,7 +846,7 @@ Public Class frmMain
 
     End Function
 
-    Private Sub GetAoBurnoutEn(ByVal str As String, ByRef chk As CheckBox)
+    Private Sub ReadAoBurnoutEn(ByVal str As String, ByRef chk As CheckBox)
 
         Dim strbuf As String
         strbuf = str
@@ -916,36 +916,36 @@ Public Class frmMain
             Call WaitPort()
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUT1)
-            Call GetAoBurnoutVal(strReceive, NumUpdowCh1)
+            Call ReadAoBurnoutVal(strReceive, NumUpdowCh1)
             Call WaitPort()
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUTEN1)
-            Call GetAoBurnoutEn(strReceive, chkCh1)
+            Call ReadAoBurnoutEn(strReceive, chkCh1)
             Call WaitPort()
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUT2)
-            Call GetAoBurnoutVal(strReceive, NumUpdowCh2)
+            Call ReadAoBurnoutVal(strReceive, NumUpdowCh2)
             Call WaitPort()
 
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUTEN2)
-            Call GetAoBurnoutEn(strReceive, chkCh2)
+            Call ReadAoBurnoutEn(strReceive, chkCh2)
             Call WaitPort()
 
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUT3)
-            Call GetAoBurnoutVal(strReceive, NumUpdowCh3)
+            Call ReadAoBurnoutVal(strReceive, NumUpdowCh3)
             Call WaitPort()
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUTEN3)
-            Call GetAoBurnoutEn(strReceive, chkCh3)
+            Call ReadAoBurnoutEn(strReceive, chkCh3)
             Call WaitPort()
             strReceive = SendCommand("RREG" & AOINFOBURNOUT4)
-            Call GetAoBurnoutVal(strReceive, NumUpdowCh4)
+            Call ReadAoBurnoutVal(strReceive, NumUpdowCh4)
             Call WaitPort()
 
             strReceive = SendCommand("RREG" & AOINFOBURNOUTEN4)
-            Call GetAoBurnoutEn(strReceive, chkCh4)
+            Call ReadAoBurnoutEn(strReceive, chkCh4)
             Call WaitPort()
 
 
